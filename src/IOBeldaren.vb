@@ -1,0 +1,40 @@
+Imports System.IO
+
+Public Class IOBeldaren
+    Dim oRead As System.IO.StreamReader
+    Dim sCurrentDir, sDir As String
+    Public LanguagePath As String
+
+
+    Public Function LanguageFileExits() As Boolean
+        ' Path is relative to the current directory, which can differ from the executable's
+        ' folder.
+        sCurrentDir = CurDir() & "\lang\lang-default.ini"
+        If System.IO.File.Exists(sCurrentDir) Then
+            LanguageFileExits = True
+            ' LanguagePath is set only on success; otherwise it keeps its earlier value.
+            LanguagePath = sCurrentDir
+        Else
+            LanguageFileExits = False
+        End If
+    End Function
+
+
+    ''' <summary>
+    ''' Creates the data, dic, img and lang folders under the current directory when missing.
+    ''' </summary>
+    Public Sub CheckFolder()
+        Dim sPath(4), dir As String
+        Dim i As Integer
+        sPath(0) = "data"
+        sPath(1) = "dic"
+        sPath(2) = "img"
+        sPath(3) = "lang"
+        For i = 0 To UBound(sPath)
+            sDir = CurDir() & "\" & sPath(i)
+            If Not Directory.Exists(sDir) Then
+                Directory.CreateDirectory(sDir)
+            End If
+        Next
+    End Sub
+End Class
