@@ -25,6 +25,7 @@ Partial Class frmMain
         Me.checkWord1 = New System.Windows.Forms.RadioButton()
         Me.checkWord2 = New System.Windows.Forms.RadioButton()
         Me.listWords = New System.Windows.Forms.ListBox()
+        Me.cboDict = New System.Windows.Forms.ComboBox()
         Me.SuspendLayout()
         '
         'checkWord1
@@ -49,6 +50,15 @@ Partial Class frmMain
         Me.listWords.Name = "listWords"
         Me.listWords.Size = New System.Drawing.Size(206, 316)
         '
+        'cboDict
+        '
+        Me.cboDict.DisplayMember = "DictTable"
+        Me.cboDict.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboDict.Location = New System.Drawing.Point(12, 12)
+        Me.cboDict.Name = "cboDict"
+        Me.cboDict.Size = New System.Drawing.Size(206, 21)
+        Me.cboDict.ValueMember = "DictFile"
+        '
         'frmMain
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -57,6 +67,7 @@ Partial Class frmMain
         Me.Controls.Add(Me.checkWord1)
         Me.Controls.Add(Me.checkWord2)
         Me.Controls.Add(Me.listWords)
+        Me.Controls.Add(Me.cboDict)
         Me.Name = "frmMain"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "LandeVel"
@@ -66,5 +77,6 @@ Partial Class frmMain
     Friend WithEvents checkWord1 As System.Windows.Forms.RadioButton
     Friend WithEvents checkWord2 As System.Windows.Forms.RadioButton
     Friend WithEvents listWords As System.Windows.Forms.ListBox
+    Friend WithEvents cboDict As System.Windows.Forms.ComboBox
 
 End Class

@@ -3,14 +3,15 @@ Public Class StartTests
     <Fact>
     Public Sub MainWindowOpensAndMakesItsFolders()
         Dim dir As String = NewWorkDir()
-        Dim main As Global.LandeVel.frmMain = Global.LandeVel.My.Forms.frmMain
-        main.Show()
-        Application.DoEvents()
-        Assert.True(main.Visible)
-        For Each name As String In {"data", "dic", "img", "lang"}
-            Assert.True(Directory.Exists(Path.Combine(dir, name)), name)
-        Next
-        main.Close()
+        Dim main As Global.LandeVel.frmMain = ShowMain()
+        Try
+            Assert.True(main.Visible)
+            For Each name As String In {"data", "dic", "img", "lang"}
+                Assert.True(Directory.Exists(Path.Combine(dir, name)), name)
+            Next
+        Finally
+            main.Close()
+        End Try
     End Sub
 
     <Fact>

@@ -1,0 +1,15 @@
+CREATE TABLE [_dict_profile] ([DictFile] TEXT(150), [DictTable] TEXT(150));
+INSERT INTO [_dict_profile] VALUES ('PaliEnglish', 'PaliEnglish');
+INSERT INTO [_dict_profile] VALUES ('ChineseEnglish', 'ChineseEnglish');
+CREATE TABLE [PaliEnglish] ([Id] COUNTER, [DictName] TEXT(150), [Words] TEXT(250), [Transcription] TEXT(250), [Content] MEMO, [Link] TEXT(150), [Audio] TEXT(150), [Photo] TEXT(150), [Author] TEXT(150),PRIMARY KEY (Id));
+INSERT INTO [PaliEnglish] VALUES (1, 'PaliEnglish', 'dhamma', 'dhamma', '<b>dhamma</b> <i>m.</i> the teaching; truth; nature', '', '', '', '');
+INSERT INTO [PaliEnglish] VALUES (2, 'PaliEnglish', 'mettā', 'metta', '<b>mettā</b> <i>f.</i> loving-kindness', '', '', '', '');
+INSERT INTO [PaliEnglish] VALUES (3, 'PaliEnglish', 'ñāṇa', 'nana', '<b>ñāṇa</b> <i>nt.</i> knowledge; insight', '', '', '', '');
+INSERT INTO [PaliEnglish] VALUES (4, 'PaliEnglish', 'saṅgha', 'sangha', '<b>saṅgha</b> <i>m.</i> the community of monks', '', '', '', '');
+INSERT INTO [PaliEnglish] VALUES (5, 'PaliEnglish', 'nibbāna', 'nibbana', '<b>nibbāna</b> <i>nt.</i> the going out; release', '', '', '', '');
+CREATE TABLE [ChineseEnglish] ([Id] COUNTER, [DictName] TEXT(150), [Words] TEXT(250), [Transcription] TEXT(250), [Content] MEMO, [Link] TEXT(150), [Audio] TEXT(150), [Photo] TEXT(150), [Author] TEXT(150),PRIMARY KEY (Id));
+INSERT INTO [ChineseEnglish] VALUES (1, 'ChineseEnglish', '你好', 'nǐ hǎo', '<b>你好</b> hello', '', '', '', '');
+INSERT INTO [ChineseEnglish] VALUES (2, 'ChineseEnglish', '谢谢', 'xièxie', '<b>谢谢</b> thank you', '', '', '', '');
+INSERT INTO [ChineseEnglish] VALUES (3, 'ChineseEnglish', '马', 'mǎ', '<b>马</b> horse', '', '', '', '');
+INSERT INTO [ChineseEnglish] VALUES (4, 'ChineseEnglish', '妈妈', 'māma', '<b>妈妈</b> mother', '', '', '', '');
+INSERT INTO [ChineseEnglish] VALUES (5, 'ChineseEnglish', '绿', 'lǜ', '<b>绿</b> green', '', '', '', '');
