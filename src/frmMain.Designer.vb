@@ -26,6 +26,12 @@ Partial Class frmMain
         Me.checkWord2 = New System.Windows.Forms.RadioButton()
         Me.listWords = New System.Windows.Forms.ListBox()
         Me.cboDict = New System.Windows.Forms.ComboBox()
+        Me.cboKeyboard = New System.Windows.Forms.ComboBox()
+        Me.EnglishUSKeyboard1 = New LandeVel.EnglishUSKeyboard()
+        Me.PalilatinKeyboard1 = New LandeVel.PalilatinKeyboard()
+        Me.PinyinKeyboard1 = New LandeVel.PinyinKeyboard()
+        Me.DevanagariKeyboard1 = New LandeVel.DevanagariKeyboard()
+        Me.txtDetails = New System.Windows.Forms.TextBox()
         Me.SuspendLayout()
         '
         'checkWord1
@@ -59,6 +65,47 @@ Partial Class frmMain
         Me.cboDict.Size = New System.Drawing.Size(206, 21)
         Me.cboDict.ValueMember = "DictFile"
         '
+        'cboKeyboard
+        '
+        Me.cboKeyboard.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboKeyboard.Items.AddRange(New Object() {"English (US)", "Pali", "Pinyin", "Devanagari"})
+        Me.cboKeyboard.Location = New System.Drawing.Point(224, 12)
+        Me.cboKeyboard.Name = "cboKeyboard"
+        Me.cboKeyboard.Size = New System.Drawing.Size(140, 21)
+        '
+        'EnglishUSKeyboard1
+        '
+        Me.EnglishUSKeyboard1.Location = New System.Drawing.Point(12, 66)
+        Me.EnglishUSKeyboard1.Name = "EnglishUSKeyboard1"
+        Me.EnglishUSKeyboard1.Size = New System.Drawing.Size(206, 20)
+        '
+        'PalilatinKeyboard1
+        '
+        Me.PalilatinKeyboard1.Location = New System.Drawing.Point(12, 66)
+        Me.PalilatinKeyboard1.Name = "PalilatinKeyboard1"
+        Me.PalilatinKeyboard1.Size = New System.Drawing.Size(206, 20)
+        '
+        'PinyinKeyboard1
+        '
+        Me.PinyinKeyboard1.Location = New System.Drawing.Point(12, 66)
+        Me.PinyinKeyboard1.Name = "PinyinKeyboard1"
+        Me.PinyinKeyboard1.Size = New System.Drawing.Size(206, 20)
+        '
+        'DevanagariKeyboard1
+        '
+        Me.DevanagariKeyboard1.Location = New System.Drawing.Point(12, 66)
+        Me.DevanagariKeyboard1.Name = "DevanagariKeyboard1"
+        Me.DevanagariKeyboard1.Size = New System.Drawing.Size(206, 20)
+        '
+        'txtDetails
+        '
+        Me.txtDetails.Location = New System.Drawing.Point(224, 40)
+        Me.txtDetails.Multiline = True
+        Me.txtDetails.Name = "txtDetails"
+        Me.txtDetails.ReadOnly = True
+        Me.txtDetails.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+        Me.txtDetails.Size = New System.Drawing.Size(404, 372)
+        '
         'frmMain
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -68,6 +115,12 @@ Partial Class frmMain
         Me.Controls.Add(Me.checkWord2)
         Me.Controls.Add(Me.listWords)
         Me.Controls.Add(Me.cboDict)
+        Me.Controls.Add(Me.cboKeyboard)
+        Me.Controls.Add(Me.EnglishUSKeyboard1)
+        Me.Controls.Add(Me.PalilatinKeyboard1)
+        Me.Controls.Add(Me.PinyinKeyboard1)
+        Me.Controls.Add(Me.DevanagariKeyboard1)
+        Me.Controls.Add(Me.txtDetails)
         Me.Name = "frmMain"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "LandeVel"
@@ -78,5 +131,11 @@ Partial Class frmMain
     Friend WithEvents checkWord2 As System.Windows.Forms.RadioButton
     Friend WithEvents listWords As System.Windows.Forms.ListBox
     Friend WithEvents cboDict As System.Windows.Forms.ComboBox
+    Friend WithEvents cboKeyboard As System.Windows.Forms.ComboBox
+    Friend WithEvents EnglishUSKeyboard1 As LandeVel.EnglishUSKeyboard
+    Friend WithEvents PalilatinKeyboard1 As LandeVel.PalilatinKeyboard
+    Friend WithEvents PinyinKeyboard1 As LandeVel.PinyinKeyboard
+    Friend WithEvents DevanagariKeyboard1 As LandeVel.DevanagariKeyboard
+    Friend WithEvents txtDetails As System.Windows.Forms.TextBox
 
 End Class
