@@ -55,7 +55,7 @@ Public Class TumoDatabase
         cmd = New OleDbCommand("SELECT DictTable FROM _dict_profile WHERE DictTable Like ?", conn)
         cmd.Parameters.AddWithValue("?", If(strDictNames, ""))
         reader = cmd.ExecuteReader()
-        If reader.FieldCount > 0 Then
+        If reader.Read() Then
             result = True
         Else
             result = False
@@ -65,21 +65,21 @@ Public Class TumoDatabase
     End Function
 
     ''' <summary>
-    ''' Returns True only after the CREATE runs, which happens only when DoesDictExist returns
-    ''' True.
+    ''' Creates the dictionary's table and returns True when DoesDictExist finds no such name;
+    ''' returns False when it does.
     ''' </summary>
     Public Function CreateDict(ByVal strTableName As String) As Boolean
         Dim cmd As OleDbCommand
         Dim conn As OleDbConnection
         Dim result As Boolean
-        If DoesDictExist(strTableName) Then
+        If Not DoesDictExist(strTableName) Then
             result = False
             Dim createCmd As OleDbCommand
             Dim dbPath As String = CurDir() & "\data\Database1.accdb"
             Dim sql As String
             Dim connString As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & dbPath & ";Persist Security Info=False;"
             createCmd = New OleDbCommand()
-            conn = New OleDbConnection("Provider=Microsoft.Jet.OleDb.4.0;data source=" & connString & "")
+            conn = New OleDbConnection(connString)
             ' Id is an auto-increment primary key; Content is MEMO for long text, other text
             ' columns cap at 150 or 250.
             sql = "CREATE TABLE [" & If(strTableName, "").Replace("]", "]]") & "] ([Id] COUNTER, [DictName] TEXT(150), [Words] TEXT(250), [Transcription] TEXT(250), [Content] MEMO, [Link] TEXT(150), [Audio] TEXT(150), [Photo] TEXT(150), [Author] TEXT(150),PRIMARY KEY (Id))"

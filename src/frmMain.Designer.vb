@@ -32,6 +32,8 @@ Partial Class frmMain
         Me.PinyinKeyboard1 = New LandeVel.PinyinKeyboard()
         Me.DevanagariKeyboard1 = New LandeVel.DevanagariKeyboard()
         Me.txtDetails = New System.Windows.Forms.TextBox()
+        Me.btnNewDict = New System.Windows.Forms.Button()
+        Me.btnDeleteDict = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
         'checkWord1
@@ -106,6 +108,20 @@ Partial Class frmMain
         Me.txtDetails.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         Me.txtDetails.Size = New System.Drawing.Size(404, 372)
         '
+        'btnNewDict
+        '
+        Me.btnNewDict.Location = New System.Drawing.Point(370, 11)
+        Me.btnNewDict.Name = "btnNewDict"
+        Me.btnNewDict.Size = New System.Drawing.Size(125, 23)
+        Me.btnNewDict.Text = "New dictionary"
+        '
+        'btnDeleteDict
+        '
+        Me.btnDeleteDict.Location = New System.Drawing.Point(503, 11)
+        Me.btnDeleteDict.Name = "btnDeleteDict"
+        Me.btnDeleteDict.Size = New System.Drawing.Size(125, 23)
+        Me.btnDeleteDict.Text = "Delete dictionary"
+        '
         'frmMain
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -121,6 +137,8 @@ Partial Class frmMain
         Me.Controls.Add(Me.PinyinKeyboard1)
         Me.Controls.Add(Me.DevanagariKeyboard1)
         Me.Controls.Add(Me.txtDetails)
+        Me.Controls.Add(Me.btnNewDict)
+        Me.Controls.Add(Me.btnDeleteDict)
         Me.Name = "frmMain"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "LandeVel"
@@ -137,5 +155,7 @@ Partial Class frmMain
     Friend WithEvents PinyinKeyboard1 As LandeVel.PinyinKeyboard
     Friend WithEvents DevanagariKeyboard1 As LandeVel.DevanagariKeyboard
     Friend WithEvents txtDetails As System.Windows.Forms.TextBox
+    Friend WithEvents btnNewDict As System.Windows.Forms.Button
+    Friend WithEvents btnDeleteDict As System.Windows.Forms.Button
 
 End Class

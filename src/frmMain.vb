@@ -20,13 +20,17 @@ Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Fills ds under strTable with the rows of sql, from data\Database1.accdb under the working
-    ''' directory.
+    ''' Opens data\Database1.accdb under the working directory.
     ''' </summary>
-    Private Sub FillTable(ByVal sql As String, ByVal strTable As String)
+    Private Function OpenDatabase() As OleDbConnection
         Dim dbPath As String = CurDir() & "\data\Database1.accdb"
         Dim conn As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & dbPath & ";Persist Security Info=False;")
         conn.Open()
+        Return conn
+    End Function
+
+    Private Sub FillTable(ByVal sql As String, ByVal strTable As String)
+        Dim conn As OleDbConnection = OpenDatabase()
         Dim adapter As New OleDbDataAdapter(New OleDbCommand(sql, conn))
         adapter.Fill(ds, strTable)
         conn.Close()
@@ -53,6 +57,50 @@ Public Class frmMain
             FillTable("SELECT * FROM [" & DictTable.Replace("]", "]]") & "]", DictTable)
         End If
         listWords.DataSource = ds.Tables(DictTable)
+    End Sub
+
+    Private Sub btnNewDict_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnNewDict.Click
+        Dim strName As String = InputBox("Name of the new dictionary:", "New dictionary")
+        If strName <> "" Then
+            NewDict(strName)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Creates the dictionary's table, records it in _dict_profile and lists it as the chosen one;
+    ''' says so when the dictionary exists.
+    ''' </summary>
+    Friend Sub NewDict(ByVal strName As String)
+        Dim db As New TumoDatabase
+        If db.CreateDict(strName) Then
+            Dim conn As OleDbConnection = OpenDatabase()
+            Dim cmd As New OleDbCommand("INSERT INTO _dict_profile (DictFile, DictTable) VALUES (?, ?)", conn)
+            cmd.Parameters.AddWithValue("?", strName)
+            cmd.Parameters.AddWithValue("?", strName)
+            cmd.ExecuteNonQuery()
+            conn.Close()
+            LoadDictList()
+            cboDict.SelectedIndex = cboDict.Items.Count - 1
+        Else
+            MsgBox("The dictionary " & strName & " exists.")
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Drops the chosen dictionary's table and its _dict_profile row, then lists what is left.
+    ''' </summary>
+    Private Sub btnDeleteDict_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDeleteDict.Click
+        Dim row As DataRowView = TryCast(cboDict.SelectedItem, DataRowView)
+        If row Is Nothing Then
+            Return
+        End If
+        Dim db As New TumoDatabase
+        db.DeleteTable(DictTable)
+        db.DeleteDictProfile(row("DictFile").ToString())
+        ' Emptied first, as the list stays bound to it when no dictionary is left.
+        ds.Tables(DictTable).Clear()
+        ds.Tables.Remove(DictTable)
+        LoadDictList()
     End Sub
 
     ''' <summary>

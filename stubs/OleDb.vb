@@ -91,11 +91,9 @@ Public Class OleDbDataReader
         reader = result
     End Sub
 
-    Public ReadOnly Property FieldCount As Integer
-        Get
-            Return reader.FieldCount
-        End Get
-    End Property
+    Public Function Read() As Boolean
+        Return reader.Read()
+    End Function
 End Class
 
 Public Class OleDbDataAdapter

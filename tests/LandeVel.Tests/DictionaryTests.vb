@@ -21,4 +21,26 @@ Public Class DictionaryTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub NewAndDeleteDictionaryChangeTheChoice()
+        NewWorkDir()
+        Dim main As Global.LandeVel.frmMain = ShowMain()
+        Try
+            main.NewDict("Sanskrit")
+            Assert.Equal("Sanskrit", main.cboDict.Text)
+            Assert.Equal("Sanskrit", main.DictTable)
+            Assert.Empty(ListedWords(main))
+            main.btnDeleteDict.PerformClick()
+            Dim names As String() = main.cboDict.Items.Cast(Of Object)().Select(Function(item) main.cboDict.GetItemText(item)).ToArray()
+            Assert.Equal({"PaliEnglish", "ChineseEnglish"}, names)
+            Assert.False(New Global.LandeVel.TumoDatabase().DoesDictExist("Sanskrit"))
+            Assert.Contains("mettā", ListedWords(main))
+            main.btnDeleteDict.PerformClick()
+            Assert.Equal("ChineseEnglish", main.cboDict.Text)
+            Assert.Contains("你好", ListedWords(main))
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
 End Class
