@@ -1,16 +1,11 @@
 Public Class DictionaryTests
 
-    Private Shared Function ListedWords(ByVal main As Global.LandeVel.frmMain) As String()
-        Return main.listWords.Items.Cast(Of Object)().Select(Function(item) main.listWords.GetItemText(item)).ToArray()
-    End Function
-
     <Fact>
     Public Sub MainWindowListsTheDictionariesAndTheChosenOnesWords()
         NewWorkDir()
         Dim main As Global.LandeVel.frmMain = ShowMain()
         Try
-            Dim names As String() = main.cboDict.Items.Cast(Of Object)().Select(Function(item) main.cboDict.GetItemText(item)).ToArray()
-            Assert.Equal({"PaliEnglish", "ChineseEnglish"}, names)
+            Assert.Equal({"PaliEnglish", "ChineseEnglish"}, ListedDictionaries(main))
             Assert.Contains("mettā", ListedWords(main))
             main.cboDict.SelectedIndex = 1
             Assert.Equal("ChineseEnglish", main.DictTable)
@@ -31,8 +26,7 @@ Public Class DictionaryTests
             Assert.Equal("Sanskrit", main.DictTable)
             Assert.Empty(ListedWords(main))
             main.btnDeleteDict.PerformClick()
-            Dim names As String() = main.cboDict.Items.Cast(Of Object)().Select(Function(item) main.cboDict.GetItemText(item)).ToArray()
-            Assert.Equal({"PaliEnglish", "ChineseEnglish"}, names)
+            Assert.Equal({"PaliEnglish", "ChineseEnglish"}, ListedDictionaries(main))
             Assert.False(New Global.LandeVel.TumoDatabase().DoesDictExist("Sanskrit"))
             Assert.Contains("mettā", ListedWords(main))
             main.btnDeleteDict.PerformClick()

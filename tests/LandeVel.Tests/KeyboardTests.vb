@@ -13,10 +13,6 @@ Public Class KeyboardTests
         Next
     End Sub
 
-    Private Shared Function ListedWords(ByVal main As Global.LandeVel.frmMain) As String()
-        Return main.listWords.Items.Cast(Of Object)().Select(Function(item) main.listWords.GetItemText(item)).ToArray()
-    End Function
-
     <Fact>
     Public Sub PaliTypingTurnsMarkedLettersIntoPali()
         NewWorkDir()

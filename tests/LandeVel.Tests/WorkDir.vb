@@ -20,4 +20,12 @@ Friend Module WorkDir
         Application.DoEvents()
         Return main
     End Function
+
+    Function ListedWords(ByVal main As Global.LandeVel.frmMain) As String()
+        Return main.listWords.Items.Cast(Of Object)().Select(Function(item) main.listWords.GetItemText(item)).ToArray()
+    End Function
+
+    Function ListedDictionaries(ByVal main As Global.LandeVel.frmMain) As String()
+        Return main.cboDict.Items.Cast(Of Object)().Select(Function(item) main.cboDict.GetItemText(item)).ToArray()
+    End Function
 End Module
