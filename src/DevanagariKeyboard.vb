@@ -14,7 +14,7 @@ Public Class DevanagariKeyboard
  ''' </summary>
  Protected Overrides Function ProcessKeyMessage(ByRef m As Message) As Boolean
      If m.Msg <> 258 Then
-         Return False
+         Return MyBase.ProcessKeyMessage(m)
      End If
      Dim ch As Integer = CInt(m.WParam.ToInt32())
      Return True

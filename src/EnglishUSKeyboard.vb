@@ -9,26 +9,32 @@ Public Class EnglishUSKeyboard
     Private LastCh As String
 
     ''' <summary>
-    ''' Runs before the base box handles the key, so Text lacks the character being typed.
+    ''' Runs before the base box handles the key, so Text lacks the character being typed until
+    ''' the key is handed to the box below.
     ''' </summary>
     Protected Overrides Function ProcessKeyMessage(ByRef m As Message) As Boolean
-        If m.Msg <> 258 Then
-            Return False
+        If m.Msg <> 258 Or EscapeFlag Then
+            Return MyBase.ProcessKeyMessage(m)
         End If
         Dim ch As Integer = CInt(m.WParam.ToInt32())
+        ' The box applies the key first, so the list below is filtered with the text as typed.
+        ' EscapeFlag sends the key straight to the base handling meanwhile.
+        EscapeFlag = True
+        MyBase.WndProc(m)
+        EscapeFlag = False
         Try
             Dim dv As DataView = New DataView
             dv.Table = frmMain.ds.Tables(frmMain.DictTable)
 
             If frmMain.checkWord1.Checked Then
-                ' Doubled quotes keep the filter literal closed; % on both sides matches
-                ' anywhere in the column.
+                ' Doubled quotes keep the filter literal closed, and brackets keep a typed
+                ' wildcard or bracket literal; % on both sides matches anywhere in the column.
                 dv.RowFilter = ("Words like '%" _
-                                + (MyBase.Text.Replace("'", "''") + "%'"))
+                                + (Regex.Replace(MyBase.Text.Replace("'", "''"), "[\[\]*%]", "[$0]") + "%'"))
                 frmMain.listWords.DataSource = dv
             ElseIf frmMain.checkWord2.Checked Then
                 dv.RowFilter = ("Transcription like '%" _
-                                + (MyBase.Text.Replace("'", "''") + "%'"))
+                                + (Regex.Replace(MyBase.Text.Replace("'", "''"), "[\[\]*%]", "[$0]") + "%'"))
                 frmMain.listWords.DataSource = dv
             End If
 
@@ -47,6 +53,7 @@ Public Class EnglishUSKeyboard
         Finally
 
         End Try
+        Return True
 
 
     End Function

@@ -10,7 +10,8 @@ Public Class PalilatinKeyboard
 
     ''' <summary>
     ''' Runs before the text box handles the key, so Me.Text here does not yet include the character
-    ''' being typed, and the list filter below reflects the text as it stood before this key.
+    ''' being typed; the list filter below first hands the key to the box, so it reflects the text
+    ''' as typed.
     ''' </summary>
     Protected Overrides Function ProcessKeyMessage( _
        ByRef m As Message) As Boolean
@@ -20,7 +21,7 @@ Public Class PalilatinKeyboard
         Dim nKeyCode As Integer
         ' Only WM_CHAR is handled. Its WParam is the character code, so the cases below compare
         ' against codes such as 97 for "a" and 65 for "A".
-        If m.Msg = &H102 Then ' WM_CHAR
+        If m.Msg = &H102 And Not EscapeFlag Then ' WM_CHAR
             nKeyCode = m.WParam.ToInt32()
             ' Each lowercase letter sits at an even index with its uppercase form at the next odd
             ' index. The cases below pick letters by index, so reordering this table changes what
@@ -58,9 +59,9 @@ Public Class PalilatinKeyboard
             arrChr(27) = "Ś"
             arrChr(28) = "ḹ"
             arrChr(29) = "Ḹ"
-            ' With an empty box nothing below runs, so the first character typed neither converts
-            ' nor filters the list.
-            If Me.TextLength <> 0 Then
+            ' With an empty box only a typed character runs below, and it filters the list
+            ' without converting.
+            If Me.TextLength <> 0 Or nKeyCode >= 32 Then
                 ' Mid is 1-based and fails on a start of 0, so a caret at the very start skips
                 ' conversion but still filters.
                 If Me.SelectionStart > 0 Then
@@ -72,15 +73,13 @@ Public Class PalilatinKeyboard
                             ' with the caret at 2 gives "a", and typing "a" then yields "kā".
                             If Mid(Me.Text, Me.SelectionStart, 1) = "a" Then
                                 ' Keeps everything before that character and appends the new
-                                ' letter. With the caret at 1 the kept part is empty. The rebuilt
-                                ' text ends at the new letter, so nothing after the caret
-                                ' survives.
+                                ' letter. With the caret at 1 the kept part is empty.
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(0)
-                                ' The rebuilt text replaces the clipboard contents and is pasted
-                                ' back into the emptied box, which leaves the caret at its end.
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                ' The rebuilt text replaces all before the caret, so the text after
+                                ' it stays, the caret follows the new letter and the clipboard is
+                                ' left alone.
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ' True marks the key as handled, so the typed letter itself is not
                                 ' inserted. Leaving here also skips the list filtering below until
                                 ' the next key.
@@ -90,45 +89,40 @@ Public Class PalilatinKeyboard
                         Case 65
                             If Mid(Me.Text, Me.SelectionStart, 1) = "A" Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(1)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             End If
                         Case 105
                             If Mid(Me.Text, Me.SelectionStart, 1) = "i" Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(2)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             End If
                         Case 73
                             If Mid(Me.Text, Me.SelectionStart, 1) = "I" Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(3)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             End If
                         Case 117
                             If Mid(Me.Text, Me.SelectionStart, 1) = "u" Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(4)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             End If
                         Case 85
                             If Mid(Me.Text, Me.SelectionStart, 1) = "U" Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(5)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             End If
@@ -138,46 +132,40 @@ Public Class PalilatinKeyboard
                             ' """" is a string holding one double-quote character.
                             If Mid(Me.Text, Me.SelectionStart, 1) = """" Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(6)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             ElseIf Mid(Me.Text, Me.SelectionStart, 1) = "~" Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(10)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             ElseIf Mid(Me.Text, Me.SelectionStart, 1) = "." Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(16)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             End If
                         Case 78
                             If Mid(Me.Text, Me.SelectionStart, 1) = """" Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(7)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             ElseIf Mid(Me.Text, Me.SelectionStart, 1) = "~" Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(11)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             ElseIf Mid(Me.Text, Me.SelectionStart, 1) = "." Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(17)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             End If
@@ -186,86 +174,76 @@ Public Class PalilatinKeyboard
                         Case 109
                             If Mid(Me.Text, Me.SelectionStart, 1) = "." Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(8)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             End If
                         Case 77
                             If Mid(Me.Text, Me.SelectionStart, 1) = "." Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(9)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             End If
                         Case 116
                             If Mid(Me.Text, Me.SelectionStart, 1) = "." Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(12)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             End If
                         Case 84
                             If Mid(Me.Text, Me.SelectionStart, 1) = "." Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(13)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             End If
                         Case 100
                             If Mid(Me.Text, Me.SelectionStart, 1) = "." Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(14)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             End If
                         Case 68
                             If Mid(Me.Text, Me.SelectionStart, 1) = "." Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(15)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             End If
                         Case 108
                             If Mid(Me.Text, Me.SelectionStart, 1) = "." Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(18)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             ElseIf Mid(Me.Text, Me.SelectionStart, 1) = "ḷ" Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(28)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             End If
                         Case 76
                             If Mid(Me.Text, Me.SelectionStart, 1) = "." Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(19)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             ElseIf Mid(Me.Text, Me.SelectionStart, 1) = "Ḷ" Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(29)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             End If
@@ -273,69 +251,66 @@ Public Class PalilatinKeyboard
                         Case 114
                             If Mid(Me.Text, Me.SelectionStart, 1) = "." Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(20)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             ElseIf Mid(Me.Text, Me.SelectionStart, 1) = "ṛ" Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(24)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             End If
                         Case 82
                             If Mid(Me.Text, Me.SelectionStart, 1) = "." Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(21)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             ElseIf Mid(Me.Text, Me.SelectionStart, 1) = "Ṛ" Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(25)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             End If
                         Case 115
                             If Mid(Me.Text, Me.SelectionStart, 1) = "." Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(22)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             ElseIf Mid(Me.Text, Me.SelectionStart, 1) = "`" Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(26)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             End If
                         Case 83
                             If Mid(Me.Text, Me.SelectionStart, 1) = "." Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(23)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             ElseIf Mid(Me.Text, Me.SelectionStart, 1) = "`" Then
                                 sText = Mid(Me.Text, 1, Me.SelectionStart - 1) & arrChr(27)
-                                Clipboard.SetDataObject(sText)
-                                Me.Clear()
-                                Me.Paste()
+                                Me.Select(0, Me.SelectionStart)
+                                Me.Paste(sText)
                                 ProcessKeyMessage = True
                                 Exit Function
                             End If
                     End Select
                 End If
+                ' The box applies the key first, so the filter below reads the text as typed.
+                ' EscapeFlag sends the key straight to the base handling meanwhile.
+                EscapeFlag = True
+                MyBase.WndProc(m)
+                ProcessKeyMessage = True
                 'Start filtering the list of words with the current text in the textbox
                 Try
                     dvAutoComplete.Table = frmMain.ds.Tables(frmMain.DictTable)
@@ -343,11 +318,12 @@ Public Class PalilatinKeyboard
                     ' Words or Transcription.
                     If frmMain.isWordSelect Then
                         ' Doubling single quotes keeps a typed apostrophe inside the filter's
-                        ' string literal, so "don't" becomes "don''t". The % wildcards match the
-                        ' text anywhere in the column.
-                        dvAutoComplete.RowFilter = "Words like '%" & Me.Text.Replace("'", "''") & "%'"
+                        ' string literal, so "don't" becomes "don''t", and brackets keep a typed
+                        ' wildcard or bracket literal. The % wildcards match the text anywhere in
+                        ' the column.
+                        dvAutoComplete.RowFilter = "Words like '%" & Regex.Replace(Me.Text.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%'"
                     Else
-                        dvAutoComplete.RowFilter = "Transcription like '%" & Me.Text.Replace("'", "''") & "%'"
+                        dvAutoComplete.RowFilter = "Transcription like '%" & Regex.Replace(Me.Text.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%'"
                     End If
                     ' A new view is built and bound to the list on every key that reaches this
                     ' point.
@@ -371,6 +347,8 @@ Public Class PalilatinKeyboard
 
                 EscapeFlag = False
             End If
+        Else
+            ProcessKeyMessage = MyBase.ProcessKeyMessage(m)
         End If
     End Function
 

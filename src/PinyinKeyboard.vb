@@ -6,16 +6,16 @@ Public Class PinyinKeyboard
     Inherits TextBox
     Private EscapeFlag As Boolean
     ''' <summary>
-    ''' Handles only character messages. Everything else, and any character not consumed below,
-    ''' falls through to the implicit False return, so default processing still inserts it.
+    ''' Handles only character messages; everything else goes to the base handling. A character
+    ''' not consumed below is handed to the box before the list is filtered.
     ''' </summary>
     Protected Overrides Function ProcessKeyMessage(ByRef m As System.Windows.Forms.Message) As Boolean
         ' 258 is WM_CHAR, so WParam holds the character code rather than a virtual key. The tests
         ' below work because Keys.D1..D4 (49..52), Keys.Space (32) and Keys.Enter (13) equal the
         ' codes of '1'..'4', space and carriage return.
-        If m.Msg = 258 Then
-            ' At this point Text does not yet contain the character being typed, so the filter
-            ' below uses the text as it stood before this keystroke.
+        If m.Msg = 258 And Not EscapeFlag Then
+            ' At this point Text does not yet contain the character being typed; the filter below
+            ' hands it to the box first, so it uses the text as typed.
             Dim Key As Integer = m.WParam.ToInt32()
             ' Table layout is index = (tone - 1) * 12 + vowel * 2 + case, with vowels a, e, i, o,
             ' u, ü and upper case = 1. For example, tone 3 lower-case o is 2 * 12 + 3 * 2 + 0 =
@@ -48,8 +48,8 @@ Public Class PinyinKeyboard
             Ch(42) = "ò" : Ch(43) = "Ò"
             Ch(44) = "ù" : Ch(45) = "Ù"
             Ch(46) = "ǜ" : Ch(47) = "Ǜ"
-            ' An empty box gets neither a tone replacement nor filtering.
-            If Len(Text) > 0 Then
+            ' An empty box gets no tone replacement; only a typed character filters it.
+            If Len(Text) > 0 Or Key >= 32 Then
                 ' Required because Mid throws when its start position is 0, which is what a caret
                 ' at the very beginning would give.
                 If SelectionStart > 0 Then
@@ -367,6 +367,11 @@ Public Class PinyinKeyboard
                             End If
                     End Select
                 End If
+                ' The box applies the key first; EscapeFlag sends it straight to the base
+                ' handling meanwhile.
+                EscapeFlag = True
+                MyBase.WndProc(m)
+                ProcessKeyMessage = True
                 ' Any exception from building the filter or from the search is swallowed. If
                 ' assigning RowFilter throws, the list keeps its previous data source.
                 Try
@@ -375,13 +380,14 @@ Public Class PinyinKeyboard
                         Data.Table = frmMain.ds.Tables(frmMain.DictTable)
                         If frmMain.isWordSelect = True Then
                             ' Doubling single quotes keeps the text inside the filter's string
-                            ' literal. Text "xi'an" gives Words like '%xi''an%'. The surrounding %
-                            ' wildcards make this a substring match anywhere in the column.
-                            Data.RowFilter = "Words like '%" & Replace(Text, "'", "''") & "%'"
+                            ' literal. Text "xi'an" gives Words like '%xi''an%'. Brackets keep a
+                            ' typed wildcard or bracket literal. The surrounding % wildcards make
+                            ' this a substring match anywhere in the column.
+                            Data.RowFilter = "Words like '%" & Regex.Replace(Replace(Text, "'", "''"), "[\[\]*%]", "[$0]") & "%'"
                         Else
                             ' Same escaping, applied to the Transcription column when
                             ' frmMain.isWordSelect is not True.
-                            Data.RowFilter = "Transcription like '%" & Replace(Text, "'", "''") & "%'"
+                            Data.RowFilter = "Transcription like '%" & Regex.Replace(Replace(Text, "'", "''"), "[\[\]*%]", "[$0]") & "%'"
                         End If
                         frmMain.listWords.DataSource = Data
                         ' Enter first applies the substring filter above and then runs the full
@@ -400,6 +406,8 @@ Public Class PinyinKeyboard
                 End Try
                 EscapeFlag = False
             End If
+        Else
+            ProcessKeyMessage = MyBase.ProcessKeyMessage(m)
         End If
     End Function
     Private mTypingStyle As String

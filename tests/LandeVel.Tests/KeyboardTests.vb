@@ -21,6 +21,12 @@ Public Class KeyboardTests
             main.cboKeyboard.SelectedIndex = 1
             TypeInto(main.PalilatinKeyboard1, "~naa.na")
             Assert.Equal("ñāṇa", main.PalilatinKeyboard1.Text)
+            Clipboard.SetText("a copied note")
+            main.PalilatinKeyboard1.Text = "mettaxy"
+            main.PalilatinKeyboard1.SelectionStart = 5
+            TypeInto(main.PalilatinKeyboard1, "a")
+            Assert.Equal("mettāxy", main.PalilatinKeyboard1.Text)
+            Assert.Equal("a copied note", Clipboard.GetText())
         Finally
             main.Close()
         End Try
@@ -48,13 +54,19 @@ Public Class KeyboardTests
         Dim main As Global.LandeVel.frmMain = ShowMain()
         Try
             Assert.True(main.isWordSelect)
-            TypeInto(main.EnglishUSKeyboard1, "mett")
+            TypeInto(main.EnglishUSKeyboard1, "me")
             Assert.Equal({"mettā"}, ListedWords(main))
+            TypeInto(main.EnglishUSKeyboard1, vbBack)
+            Assert.Equal({"dhamma", "mettā"}, ListedWords(main))
             main.checkWord2.Checked = True
             Assert.False(main.isWordSelect)
             main.cboKeyboard.SelectedIndex = 1
-            TypeInto(main.PalilatinKeyboard1, "nibb")
-            Assert.Equal({"nibbāna"}, ListedWords(main))
+            TypeInto(main.PalilatinKeyboard1, "s")
+            Assert.Equal({"saṅgha"}, ListedWords(main))
+            main.cboDict.SelectedIndex = 1
+            main.cboKeyboard.SelectedIndex = 2
+            TypeInto(main.PinyinKeyboard1, "ma")
+            Assert.Equal({"妈妈"}, ListedWords(main))
         Finally
             main.Close()
         End Try
