@@ -16,7 +16,7 @@ Public Class DevanagariKeyboard
      If m.Msg <> 258 Then
          Return MyBase.ProcessKeyMessage(m)
      End If
-     Dim ch As Integer = CInt(m.WParam.ToInt32())
+     Dim ch As Integer = m.WParam.ToInt32()
      Return True
  End Function
 End Class

@@ -9,14 +9,13 @@ Public Class EnglishUSKeyboard
     Private LastCh As String
 
     ''' <summary>
-    ''' Runs before the base box handles the key, so Text lacks the character being typed until
-    ''' the key is handed to the box below.
+    ''' Runs before the base box handles the key, so Text lacks the character being typed.
     ''' </summary>
     Protected Overrides Function ProcessKeyMessage(ByRef m As Message) As Boolean
         If m.Msg <> 258 Or EscapeFlag Then
             Return MyBase.ProcessKeyMessage(m)
         End If
-        Dim ch As Integer = CInt(m.WParam.ToInt32())
+        Dim ch As Integer = m.WParam.ToInt32()
         ' The box applies the key first, so the list below is filtered with the text as typed.
         ' EscapeFlag sends the key straight to the base handling meanwhile.
         EscapeFlag = True

@@ -24,7 +24,7 @@ Public Class IOBeldaren
     ''' Creates the data, dic, img and lang folders under the current directory when missing.
     ''' </summary>
     Public Sub CheckFolder()
-        Dim sPath(4), dir As String
+        Dim sPath(4) As String
         Dim i As Integer
         sPath(0) = "data"
         sPath(1) = "dic"

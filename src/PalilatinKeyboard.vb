@@ -16,7 +16,6 @@ Public Class PalilatinKeyboard
     Protected Overrides Function ProcessKeyMessage( _
        ByRef m As Message) As Boolean
         Dim sText As String
-        Dim sQueryFilter As String
 
         Dim nKeyCode As Integer
         ' Only WM_CHAR is handled. Its WParam is the character code, so the cases below compare

@@ -69,7 +69,6 @@ Public Class TumoDatabase
     ''' returns False when it does.
     ''' </summary>
     Public Function CreateDict(ByVal strTableName As String) As Boolean
-        Dim cmd As OleDbCommand
         Dim conn As OleDbConnection
         Dim result As Boolean
         If Not DoesDictExist(strTableName) Then
@@ -78,12 +77,10 @@ Public Class TumoDatabase
             Dim dbPath As String = CurDir() & "\data\Database1.accdb"
             Dim sql As String
             Dim connString As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & dbPath & ";Persist Security Info=False;"
-            createCmd = New OleDbCommand()
             conn = New OleDbConnection(connString)
             ' Id is an auto-increment primary key; Content is MEMO for long text, other text
             ' columns cap at 150 or 250.
             sql = "CREATE TABLE [" & If(strTableName, "").Replace("]", "]]") & "] ([Id] COUNTER, [DictName] TEXT(150), [Words] TEXT(250), [Transcription] TEXT(250), [Content] MEMO, [Link] TEXT(150), [Audio] TEXT(150), [Photo] TEXT(150), [Author] TEXT(150),PRIMARY KEY (Id))"
-            cmd = New OleDbCommand(sql, conn)
             conn.Open()
             createCmd = New OleDbCommand(sql, conn)
             createCmd.ExecuteNonQuery()
