@@ -330,7 +330,7 @@ Public Class PalilatinKeyboard
 
                     ' Enter arrives as character 13 and runs the full search on the same column.
                     ' It is only reached when the box is not empty.
-                    If nKeyCode = 13 Then
+                    If nKeyCode = Keys.Enter Then
                         If frmMain.isWordSelect Then
                             frmMain.SearchWords(frmMain.DictTable, "Words", Me.Text)
                         Else
