@@ -2,18 +2,18 @@ Imports System.IO
 
 Public Class IOBeldaren
     Dim oRead As System.IO.StreamReader
-    Dim sCurrentDir, sDir As String
+    Dim sLanguageFile, sDir As String
     Public LanguagePath As String
 
 
     Public Function LanguageFileExits() As Boolean
         ' Path is relative to the current directory, which can differ from the executable's
         ' folder.
-        sCurrentDir = CurDir() & "\lang\lang-default.ini"
-        If System.IO.File.Exists(sCurrentDir) Then
+        sLanguageFile = CurDir() & "\lang\lang-default.ini"
+        If System.IO.File.Exists(sLanguageFile) Then
             LanguageFileExits = True
             ' LanguagePath is set only on success; otherwise it keeps its earlier value.
-            LanguagePath = sCurrentDir
+            LanguagePath = sLanguageFile
         Else
             LanguageFileExits = False
         End If
