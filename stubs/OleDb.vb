@@ -48,9 +48,6 @@ Public Class OleDbCommand
     Private ReadOnly oleConnection As OleDbConnection
     Public ReadOnly Parameters As New OleDbParameterCollection(command)
 
-    Public Sub New()
-    End Sub
-
     Public Sub New(ByVal sql As String, ByVal conn As OleDbConnection)
         command.CommandText = sql
         oleConnection = conn
